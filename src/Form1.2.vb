@@ -288,7 +288,7 @@ Partial Public Class Form1
     Public Function loggaasisaan()
 
         Dim xmlstring As String
-        xmlstring = "<?xml version ""1.0"" encoding=""UTF-8""?><request>" & "<Username>" & "admin" & "</Username>" & "<Password>" & masterpass & "</Password>" & "<password_type>4</password_type>" & "</request>"
+        xmlstring = "<?xml version ""1.0"" encoding=""UTF-8""?><request>" & "<Username>" & usernamebox.Text & "</Username>" & "<Password>" & masterpass & "</Password>" & "<password_type>4</password_type>" & "</request>"
 
         Try
 

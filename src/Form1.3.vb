@@ -7,6 +7,8 @@ Partial Public Class Form1
 
     Dim upnp_state As String
     Dim usbsamba_state As String
+    Dim dlna_state As String
+    Dim sambausers_state As String
     ''' <summary>
     ''' Raw net-mode reply kept by get_network_info; set_network edits it and posts it back, so
     ''' get_network_info must have run first.
@@ -476,7 +478,7 @@ Partial Public Class Form1
         upnp_state = Replace(upnp_state, "<response>", "<request>")
         upnp_state = Replace(upnp_state, "</response>", "</request>")
         Dim xDoc As XDocument = XDocument.Parse(upnp_state)
-        If state <> xDoc.Descendants("response").Elements("UpnpStatus").Value Then
+        If state <> xDoc.Descendants("request").Elements("UpnpStatus").Value Then
             xDoc.Descendants("request").Elements("UpnpStatus").Value = state
             postwhere = "/api/security/upnp"
             make_request(xDoc.ToString)
@@ -501,6 +503,106 @@ Partial Public Class Form1
         End If
         If state = "1" Then
             CheckBox4.Checked = True
+        End If
+
+        Return False
+    End Function
+
+    Public Function setsamba()
+        Dim state As String = "0"
+        If CheckBox4.Checked = True Then
+            state = "1"
+        End If
+        usbsamba_state = Replace(usbsamba_state, "<response>", "<request>")
+        usbsamba_state = Replace(usbsamba_state, "</response>", "</request>")
+        Dim xDoc As XDocument = XDocument.Parse(usbsamba_state)
+        If state <> xDoc.Descendants("request").Elements("enabled").Value Then
+            xDoc.Descendants("request").Elements("enabled").Value = state
+            postwhere = "/api/sdcard/sdcardsamba"
+            make_request(xDoc.ToString)
+        End If
+
+        Return False
+    End Function
+
+    Public Function get_sdsettings()
+        getwhere = "/api/sdcard/dlna-setting"
+        dlna_state = getdata()
+
+        Dim xDoc As XDocument = XDocument.Parse(dlna_state)
+        Dim state As String
+
+        state = xDoc.Descendants("response").Elements("enabled").Value
+        CheckBox5.Enabled = True
+
+        If state = "0" Then
+            CheckBox5.Checked = False
+        End If
+        If state = "1" Then
+            CheckBox5.Checked = True
+        End If
+
+        Return False
+    End Function
+
+    Public Function set_sdsettings()
+        Dim state As String = "0"
+        If CheckBox5.Checked = True Then
+            state = "1"
+        End If
+        dlna_state = Replace(dlna_state, "<response>", "<request>")
+        dlna_state = Replace(dlna_state, "</response>", "</request>")
+        Dim xDoc As XDocument = XDocument.Parse(dlna_state)
+        If state <> xDoc.Descendants("request").Elements("enabled").Value Then
+            xDoc.Descendants("request").Elements("enabled").Value = state
+            postwhere = "/api/sdcard/dlna-setting"
+            make_request(xDoc.ToString)
+        End If
+
+        Return False
+    End Function
+
+    Public Function get_bridgemode()
+        getwhere = "/api/security/bridgemode"
+
+        Dim xDoc As XDocument = XDocument.Parse(getdata())
+        Dim state As String
+
+        state = xDoc.Descendants("response").Elements("bridgemode").Value
+        CheckBox6.Enabled = True
+
+        If state = "0" Then
+            CheckBox6.Checked = False
+        End If
+        If state = "1" Then
+            CheckBox6.Checked = True
+        End If
+
+        Return False
+    End Function
+
+    Public Function get_sambausers()
+        getwhere = "/api/sdcard/share-account"
+        sambausers_state = getdata()
+
+        Dim xDoc As XDocument = XDocument.Parse(sambausers_state)
+        TextBox27.Text = xDoc.Descendants("response").Elements("username").Value
+        TextBox28.Text = xDoc.Descendants("response").Elements("password").Value
+        TextBox27.Enabled = True
+        TextBox28.Enabled = True
+
+        Return False
+    End Function
+
+    Public Function set_sambausers()
+        sambausers_state = Replace(sambausers_state, "<response>", "<request>")
+        sambausers_state = Replace(sambausers_state, "</response>", "</request>")
+        Dim xDoc As XDocument = XDocument.Parse(sambausers_state)
+        If xDoc.Descendants("request").Elements("username").Value <> TextBox27.Text Or xDoc.Descendants("request").Elements("password").Value <> TextBox28.Text Then
+            xDoc.Descendants("request").Elements("username").Value = TextBox27.Text
+            xDoc.Descendants("request").Elements("password").Value = TextBox28.Text
+            postwhere = "/api/sdcard/share-account"
+            make_request(xDoc.ToString)
         End If
 
         Return False

@@ -4,6 +4,14 @@ Imports System.Xml
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
+    Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
+        setattributes()
+    End Sub
+
+    Private Sub Button6_Click(sender As System.Object, e As System.EventArgs) Handles Button6.Click
+        retattributes()
+    End Sub
+
     Private Sub Button7_Click(sender As System.Object, e As System.EventArgs) Handles Button7.Click
         postwhere = "/api/device/control"
         Dim xml As XDocument = XDocument.Parse("<request><Control></Control></request>")

@@ -49,11 +49,11 @@ Partial Public Class Form1
     Friend WithEvents Button10 As System.Windows.Forms.Button
     Friend WithEvents Label39 As System.Windows.Forms.Label
     Friend WithEvents usernamebox As System.Windows.Forms.TextBox
-    Dim toolbox_version As String
+    Dim toolbox_version As String = My.Application.Info.Version.ToString
     Friend WithEvents ipaddressbox As System.Windows.Forms.TextBox
     Friend WithEvents passwordbox As System.Windows.Forms.TextBox
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs)
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Me.Text = ("Huawei E5186 Toolbox v" + toolbox_version)
 
@@ -123,5 +123,10 @@ Partial Public Class Form1
         _Doc.Save("config.xml")
         Return False
     End Function
+
+    Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
+        Timer1.Interval = TrackBar1.Value * 1000
+        Label32.Text = "Update interval: " & TrackBar1.Value & "secs"
+    End Sub
 
 End Class
