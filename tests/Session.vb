@@ -10,11 +10,12 @@ Public Class Session
 
     Public ReadOnly Router As RouterStub.Router
     Public ReadOnly Form As E5186Toolbox.Form1
+    Private ReadOnly address As String
 
     Public Sub New()
         Dim free As New TcpListener(IPAddress.Loopback, 0)
         free.Start()
-        Dim address = "127.0.0.1:" & CType(free.LocalEndpoint, IPEndPoint).Port
+        address = "127.0.0.1:" & CType(free.LocalEndpoint, IPEndPoint).Port
         free.Stop()
         Router = New RouterStub.Router("http://" & address & "/")
         Router.Start()
@@ -22,10 +23,10 @@ Public Class Session
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "config.xml"), "config.xml")
         Form = New E5186Toolbox.Form1()
         Form.Show()
-        Form.ipaddressbox.Text = address
     End Sub
 
     Public Sub Login(Optional password As String = "admin")
+        Form.ipaddressbox.Text = address
         Form.passwordbox.Text = password
         Form.Button1.PerformClick()
     End Sub

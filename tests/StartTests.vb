@@ -4,6 +4,7 @@ Public Class StartTests
         Using s As New Session()
             Dim form = s.Form
             Assert.EndsWith(" v" & GetType(E5186Toolbox.Form1).Assembly.GetName().Version.ToString(), form.Text)
+            Assert.Equal("127.0.0.1:8186", form.ipaddressbox.Text)
             Assert.Equal("admin", form.usernamebox.Text)
             Assert.Equal("admin", form.passwordbox.Text)
             Assert.Equal(10, form.ComboBox3.Items.Count)
