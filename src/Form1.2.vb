@@ -39,8 +39,11 @@ Partial Public Class Form1
         If (RichTextBox3.Enabled = True) Then
             RichTextBox3.Text = Replace(RichTextBox2.Text, "<response>", "<request>")
             RichTextBox3.Text = Replace(RichTextBox3.Text, "</response>", "</request>")
-            Dim XDoc = XDocument.Parse(RichTextBox3.Text)
-            RichTextBox3.Text = XDoc.ToString()
+            Try
+                Dim XDoc = XDocument.Parse(RichTextBox3.Text)
+                RichTextBox3.Text = XDoc.ToString()
+            Catch
+            End Try
         End If
         Return False
     End Function
@@ -335,8 +338,8 @@ Partial Public Class Form1
                 http.Abort()
             End If
 
-            ' Reached for any reply that raised no exception, so polling and the action buttons
-            ' start even when login was refused.
+            ' Polling and the action buttons start only after an OK login reply.
+            If connstate <> "OK" Then Return False
             Timer1.Enabled = True
             Label32.Text = "Update interval: " & TrackBar1.Value & "secs"
             Button2.Enabled = True

@@ -109,8 +109,8 @@ Partial Public Class Form1
         lteband_state = Replace(lteband_state, "</response>", "</request>")
         Dim xDoc As XDocument = XDocument.Parse(lteband_state)
 
-        ' These defaults are posted when a combo selection matches nothing, or when config.xml
-        ' cannot be read and the outer Catch skips the lookup.
+        ' These defaults are posted when a combo selection matches nothing. When config.xml cannot
+        ' be read, the outer Catch keeps the band the router is set to.
         Dim netmode As String = "00"
         Dim lteband As String = "800C5"
 
@@ -152,7 +152,7 @@ Partial Public Class Form1
 
 
         Catch
-
+            lteband = xDoc.Descendants("request").Elements("LTEBand").Value
         End Try
 
         ' The post happens only when mode or band differs from the last read, so an unchanged form

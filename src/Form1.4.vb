@@ -28,10 +28,13 @@ Partial Public Class Form1
 
     Private Sub Button9_Click(sender As System.Object, e As System.EventArgs) Handles Button9.Click
         getwhere = ComboBox3.Text
-        ' A reply that is not XML throws here and nothing catches it, so the box is not filled and
-        ' the two calls below do not run.
-        Dim xml As XDocument = XDocument.Parse(CStr(getdata()))
-        RichTextBox2.Text = xml.ToString()
+        Dim data As String = CStr(getdata())
+        Try
+            Dim xml As XDocument = XDocument.Parse(data)
+            RichTextBox2.Text = xml.ToString()
+        Catch
+            RichTextBox2.Text = data
+        End Try
         gethomepage()
         apirequestparse()
     End Sub

@@ -49,6 +49,11 @@ Public Class ActionTests
             f.RichTextBox3.Text = ""
             Assert.Equal("Error", s.ClickAnswering(f.Button10, "OK"))
             Assert.Equal(1, s.Router.Posts)
+
+            f.ComboBox3.Text = "/html/missing.html"
+            f.Button9.PerformClick()
+            Assert.Equal("404 Not Found", f.RichTextBox2.Text)
+            Assert.Equal("404 Not Found", f.RichTextBox3.Text)
         End Using
     End Sub
 End Class

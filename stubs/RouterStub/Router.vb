@@ -67,6 +67,10 @@ Public Class Router
             Token = NewToken()
             Return "<html><head><meta name=""csrf_token"" content=""" & Token & """/></head><body></body></html>"
         End If
+        If Not path.StartsWith("/api/") Then
+            response.StatusCode = 404
+            Return "404 Not Found"
+        End If
         Dim sameSession = request.Cookies("SessionID") IsNot Nothing AndAlso request.Cookies("SessionID").Value = session
         If request.HttpMethod = "POST" Then
             If request.Headers("__RequestVerificationToken") <> Token Then Return ErrorReply(125001)
