@@ -60,7 +60,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub TextBox29_TextChanged(sender As System.Object, e As System.EventArgs) Handles usernamebox.TextChanged
+    Private Sub usernamebox_TextChanged(sender As System.Object, e As System.EventArgs) Handles usernamebox.TextChanged
 
     End Sub
 End Class
