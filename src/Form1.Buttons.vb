@@ -28,7 +28,7 @@ Partial Public Class Form1
 
     Private Sub Button9_Click(sender As System.Object, e As System.EventArgs) Handles Button9.Click
         getwhere = ComboBox3.Text
-        Dim data As String = CStr(getdata())
+        Dim data As String = getdata()
         Try
             Dim xml As XDocument = XDocument.Parse(data)
             RichTextBox2.Text = xml.ToString()

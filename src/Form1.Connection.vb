@@ -89,7 +89,6 @@ Partial Public Class Form1
         Timer1.Enabled = False
 
         Try
-            Dim mycookiejar As New CookieContainer
             Dim http As Object
             http = CreateObject("Microsoft.XMLHTTP")
             http.open("GET", "http://" & ipaddressbox.Text & getwhere, False)
@@ -98,12 +97,6 @@ Partial Public Class Form1
             http.setRequestHeader("__RequestVerificationToken", VerToken)
 
             http.send()
-
-            If (http.readyState = 4) Then
-
-                Dim getresponse As String
-                getresponse = http.responseText
-            End If
 
             Timer1.Enabled = True
             Return http.responsetext
@@ -125,7 +118,6 @@ Partial Public Class Form1
         ' The timer is stopped here and not restarted; polling resumes only where a caller enables
         ' it again.
         Timer1.Enabled = False
-        Dim mycookiejar As New CookieContainer
         Dim http As Object
         http = CreateObject("Microsoft.XMLHTTP")
 
@@ -147,9 +139,7 @@ Partial Public Class Form1
                 ' Each successful POST replaces the token with the one from the reply, so a new
                 ' request can only go out after this one has finished.
                 VerToken = http.getResponseHeader("__RequestVerificationToken")
-                Dim getresponse As String
-                getresponse = http.responseText
-                RichTextBox1.Text = VerToken & getresponse & RichTextBox1.Text
+                RichTextBox1.Text = VerToken & http.responseText & RichTextBox1.Text
             End If
         Else
             http.Abort()
@@ -315,10 +305,7 @@ Partial Public Class Form1
                     ' The login reply carries the next token under this header name; every later
                     ' request sends whatever is stored here.
                     VerToken = http.getResponseHeader("__RequestVerificationTokenone")
-                    Dim getresponse As String
-                    getresponse = http.responseText
-
-                    Label4.Text = check_result(getresponse)
+                    Label4.Text = check_result(http.responseText)
                     RichTextBox1.Text = http.responseText & "n\used token:" & VerToken & RichTextBox1.Text
 
 
